@@ -137,8 +137,8 @@ Public Class Form1
 
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing only hides the window; the form really closes only after WantToClose is set from
-        ' the tray icon.
-        If WantToClose = False Then
+        ' the tray icon, or when Windows logs off or shuts down.
+        If WantToClose = False AndAlso e.CloseReason <> Windows.Forms.CloseReason.WindowsShutDown Then
             e.Cancel = True
             Me.Hide()
         End If
