@@ -1,6 +1,5 @@
 Public Class Form1
 
-    Private temp As String
     Private WantToClose As Boolean = False
 
     Public Function emptyAll() As Boolean
@@ -65,8 +64,7 @@ Public Class Form1
                 ' A failed conversion is written to the console and the other boxes keep their
                 ' previous text.
                 Try
-                    temp = decValue.Text
-                    hexValue.Text = Hex(Replace(temp, " ", ""))
+                    hexValue.Text = Hex(Replace(decValue.Text, " ", ""))
                     binValue.Text = dec2baseN(decValue.Text, 2)
                 Catch ex As Exception
                     Console.WriteLine(ex.ToString())
@@ -87,8 +85,7 @@ Public Class Form1
         If hexValue.ContainsFocus Then    ' for when the changes are not made by user
             If Len(hexValue.Text) >= 1 Then
                 Try
-                    temp = hexValue.Text
-                    decValue.Text = CInt(("&H" & Replace(temp, " ", "")))
+                    decValue.Text = CInt("&H" & Replace(hexValue.Text, " ", ""))
                     binValue.Text = dec2baseN(decValue.Text, 2)
                 Catch ex As Exception
                     Console.WriteLine(ex.ToString())
@@ -108,9 +105,7 @@ Public Class Form1
         If binValue.ContainsFocus Then    ' for when the changes are not made by user
             If Len(binValue.Text) >= 1 Then
                 Try
-                    temp = binValue.Text
-                    temp = Replace(temp, " ", "")
-                    decValue.Text = baseN2dec(temp, 2)
+                    decValue.Text = baseN2dec(Replace(binValue.Text, " ", ""), 2)
                     hexValue.Text = dec2baseN(decValue.Text, 16)
                 Catch ex As Exception
                     Console.WriteLine(ex.ToString())
