@@ -32,18 +32,17 @@ Public Class Form1
     End Function
 
     Public Function dec2baseN(ByVal value, ByVal outBase) As String
-        Dim baseNValue, shortDivNum, remainder, baseNText
+        Dim baseNValue, remainder, baseNText
 
-        shortDivNum = outBase
         baseNValue = value
         ' Remainders come out least significant digit first, hence the reverse at the end; the
         ' loop runs at least once, so 0 gives "0". E.g. 10 in base 2 yields 0,1,0,1, reversed to
         ' "1010".
         Do
-            remainder = baseNValue Mod shortDivNum
-            baseNValue = Int(baseNValue / shortDivNum)
+            remainder = baseNValue Mod outBase
+            baseNValue = Int(baseNValue / outBase)
             If remainder >= 10 Then remainder = Chr(65 + (remainder - 10))
-            baseNText = baseNText & CStr(remainder)
+            baseNText = baseNText & remainder
         Loop Until baseNValue = 0
 
         dec2baseN = StrReverse(baseNText)
