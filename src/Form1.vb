@@ -10,21 +10,21 @@ Public Class Form1
     End Function
 
     Public Function baseN2dec(ByVal value, ByVal inBase) As String
-        Dim i, charNum, dechar, baseNdec
+        Dim i, digits, digit, baseNdec
 
         ' Reversing puts the least significant digit first, so position i weighs inBase^i; e.g.
         ' "101" in base 2 gives 1 + 0 + 4 = 5.
-        charNum = StrReverse(UCase(value))
+        digits = StrReverse(UCase(value))
 
-        For i = 0 To Len(charNum) - 1
-            dechar = Mid(charNum, i + 1, 1)
+        For i = 0 To Len(digits) - 1
+            digit = Mid(digits, i + 1, 1)
 
-            If Not IsNumeric(dechar) Then
+            If Not IsNumeric(digit) Then
                 ' Letters count from A=10 upward; the input is uppercased above, so "f" also
                 ' counts 15.
-                baseNdec = baseNdec + (((Asc(dechar) - 65) + 10) * (inBase ^ i))
+                baseNdec = baseNdec + (((Asc(digit) - 65) + 10) * (inBase ^ i))
             Else
-                baseNdec = baseNdec + ((inBase ^ i) * CInt(dechar))
+                baseNdec = baseNdec + ((inBase ^ i) * CInt(digit))
             End If
         Next
 
